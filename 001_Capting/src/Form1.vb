@@ -166,16 +166,16 @@ Public Class Form1
         If System.IO.Directory.Exists(savedir) Then
         Else
 
-            If System.IO.Directory.Exists(appPath & "\saveimg\") Then
-                savedir = appPath & "\saveimg\"
-                folderselect_box.Text = appPath & "\saveimg\"
+            If System.IO.Directory.Exists(appPath & "saveimg" & Path.DirectorySeparatorChar) Then
+                savedir = appPath & "saveimg" & Path.DirectorySeparatorChar
+                folderselect_box.Text = appPath & "saveimg" & Path.DirectorySeparatorChar
 
             Else
 
                 '存在しない場合はフォルダ作成をする
-                System.IO.Directory.CreateDirectory(appPath & "\saveimg\")
-                savedir = appPath & "\saveimg\"
-                folderselect_box.Text = appPath & "\saveimg\"
+                System.IO.Directory.CreateDirectory(appPath & "saveimg" & Path.DirectorySeparatorChar)
+                savedir = appPath & "saveimg" & Path.DirectorySeparatorChar
+                folderselect_box.Text = appPath & "saveimg" & Path.DirectorySeparatorChar
 
             End If
         End If
@@ -404,10 +404,10 @@ Public Class Form1
 
     Private Sub folderselect_Click(sender As System.Object, e As System.EventArgs) Handles folderselect.Click
         If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            folderselect_box.Text = FolderBrowserDialog1.SelectedPath
+            folderselect_box.Text = FolderBrowserDialog1.SelectedPath & Path.DirectorySeparatorChar
             ' Applied to savedir at once and also persisted.
-            My.Settings.savedir = FolderBrowserDialog1.SelectedPath
-            savedir = FolderBrowserDialog1.SelectedPath
+            My.Settings.savedir = FolderBrowserDialog1.SelectedPath & Path.DirectorySeparatorChar
+            savedir = FolderBrowserDialog1.SelectedPath & Path.DirectorySeparatorChar
         End If
     End Sub
 
