@@ -113,7 +113,7 @@ Public Class Form2
 
 
         ' Each capture overwrites this file.
-        PictureBox1.Image.Save(savestr & "img.png", System.Drawing.Imaging.ImageFormat.Png)
+        g.Save(savestr & "img.png", System.Drawing.Imaging.ImageFormat.Png)
 
         If Form1.uploadcheck.Checked Then
 
@@ -129,7 +129,7 @@ Public Class Form2
             Dim strNow As String = dtNow.ToString("yyyy_MM_dd_HH_mm_ss")
 
             ' savedir is joined without a separator, so it must end with one.
-            PictureBox1.Image.Save(Form1.savedir & strNow & ".png", System.Drawing.Imaging.ImageFormat.Png)
+            g.Save(Form1.savedir & strNow & ".png", System.Drawing.Imaging.ImageFormat.Png)
 
         End If
 
