@@ -1,0 +1,125 @@
+Imports System.IO
+
+Public Class HotkeyTests
+    Private ReadOnly image As String = Path.Combine(Ui.OutDir, "img.png")
+
+    <Fact>
+    Public Sub KeyDownShowsTheKeyNameAndStoresItsCodeAndEscClearsIt()
+        Dim form As Capting.Form1 = Ui.NewForm1()
+        Dim fields = Ui.Run(Function() {
+            Tuple.Create(form.set_shorcatkey, form.set_shorcatkey_txtbox),
+            Tuple.Create(form.set_activecapkey, form.set_activecapkey_txtbox),
+            Tuple.Create(form.set_hanicapkey, form.set_hanicapkey_txtbox)})
+        Dim stored As Func(Of Integer)() = {
+            Function() Capting.My.MySettings.Default.Shortcatkey,
+            Function() Capting.My.MySettings.Default.Activecapkey,
+            Function() Capting.My.MySettings.Default.Hanicapkey}
+        Dim names As Func(Of String)() = {
+            Function() Capting.My.MySettings.Default.Shorcatkey_name,
+            Function() Capting.My.MySettings.Default.Activecapkey_name,
+            Function() Capting.My.MySettings.Default.Hanicapkey_name}
+        Ui.Run(Sub() form.Button3.PerformClick())
+        For i As Integer = 0 To 2
+            Dim button As Button = fields(i).Item1, box As TextBox = fields(i).Item2
+            Ui.Run(Sub() button.PerformClick())
+            Assert.True(Ui.Run(Function() box.Visible))
+            Ui.Press(box, Keys.A Or Keys.Shift Or Keys.Control)
+            Assert.Equal("Shift+Control+A", Ui.Run(Function() button.Text))
+            Assert.Equal(CInt(Keys.A), stored(i)())
+            Assert.Equal("Shift+Control+A", names(i)())
+            Assert.False(Ui.Run(Function() box.Visible))
+            Ui.Run(Sub() button.PerformClick())
+            Ui.Press(box, Keys.Escape)
+            Assert.Equal("未設定", Ui.Run(Function() button.Text))
+            Assert.Equal(0, stored(i)())
+            Assert.Equal("", names(i)())
+        Next
+        Assert.Equal(0, Ui.Run(Function() form.shorcatkey_id + form.activecapkey_id + form.hanicapkey_id))
+    End Sub
+
+    <Fact>
+    Public Sub ShortcutKeyHeldDownTakesANormalCapture()
+        Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.Shortcatkey = Keys.F8)
+        File.Delete(image)
+        Ui.Xdotool("keydown F8")
+        Try
+            Ui.WaitFor(Function() File.Exists(image))
+        Finally
+            Ui.Xdotool("keyup F8")
+        End Try
+        Threading.Thread.Sleep(200)
+        Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
+            Assert.Equal(Ui.Run(Function() New Size(form.Width - 16, form.Height - 64 - 23)), png.Size)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ActiveKeyCapturesTheFocusedWindow()
+        Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.Activecapkey = Keys.F9)
+        Dim window As String = Ui.Run(Function() form.Handle.ToString())
+        Ui.Xdotool("windowfocus --sync " & window)
+        File.Delete(image)
+        Ui.Xdotool("keydown F9")
+        Try
+            Ui.WaitFor(Function() File.Exists(image))
+        Finally
+            Ui.Xdotool("keyup F9")
+        End Try
+        Ui.WaitFor(Function() form.Timer1.Enabled)
+        Dim geometry As String = XdotoolOutput("getwindowfocus -f getwindowgeometry")
+        Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
+            Assert.Contains("Geometry: " & png.Width & "x" & png.Height, geometry)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RegionKeyOpensTheOverlayWhoseDragSavesTheRectangleAndRightClickCancels()
+        Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.Hanicapkey = Keys.F10)
+        Dim overlay As Form = OpenOverlay()
+        Assert.Equal(0.0, Ui.Run(Function() form.Opacity))
+        Assert.False(Ui.Run(Function() form.Timer1.Enabled))
+        File.Delete(image)
+        Mouse(overlay, "OnMouseDown", MouseButtons.Left, 320, 280)
+        Mouse(overlay, "OnMouseMove", MouseButtons.Left, 260, 240)
+        Mouse(overlay, "OnMouseMove", MouseButtons.Left, 200, 200)
+        Mouse(overlay, "OnMouseUp", MouseButtons.Left, 200, 200)
+        Ui.WaitFor(Function() File.Exists(image))
+        Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
+            Assert.Equal(New Size(120, 80), png.Size)
+        End Using
+        Ui.WaitFor(Function() form.Opacity = 1 AndAlso form.Timer1.Enabled)
+
+        overlay = OpenOverlay()
+        Mouse(overlay, "OnMouseDown", MouseButtons.Right, 200, 200)
+        Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1 AndAlso form.Timer1.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub StartInRegionModeOpensTheOverlayAndRightClickBringsForm1Back()
+        Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.hanimode_open = True)
+        Ui.WaitFor(Function() Ui.OpenForm("Form2") IsNot Nothing)
+        Assert.Equal(0.0, Ui.Run(Function() form.Opacity))
+        Mouse(Ui.OpenForm("Form2"), "OnMouseDown", MouseButtons.Right, 200, 200)
+        Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1)
+        Assert.False(Ui.Run(Function() form.hani_mode_open))
+    End Sub
+
+    Private Function OpenOverlay() As Form
+        Ui.Xdotool("keydown F10 sleep 0.1 keyup F10")
+        Ui.WaitFor(Function() Ui.OpenForm("Form2") IsNot Nothing)
+        Threading.Thread.Sleep(500)
+        Return Ui.OpenForm("Form2")
+    End Function
+
+    ''' <summary>Raises a mouse event on the overlay, as the pointer does.</summary>
+    Private Sub Mouse(overlay As Form, handler As String, button As MouseButtons, x As Integer, y As Integer)
+        Ui.Run(Sub() GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(overlay, {New MouseEventArgs(button, 1, x, y, 0)}))
+    End Sub
+
+    Private Function XdotoolOutput(arguments As String) As String
+        Dim run As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text As String = run.StandardOutput.ReadToEnd()
+        run.WaitForExit()
+        Return text
+    End Function
+End Class
