@@ -73,25 +73,47 @@ Public Class HotkeyTests
     End Sub
 
     <Fact>
-    Public Sub RegionKeyOpensTheOverlayWhoseDragSavesTheRectangleAndRightClickCancels()
+    Public Sub RegionKeyOpensTheOverlayWhereRightClickCancelsAndADragSavesTheScreenUnderIt()
         Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.Hanicapkey = Keys.F10)
-        Dim overlay As Form = OpenOverlay()
-        Assert.Equal(0.0, Ui.Run(Function() form.Opacity))
-        Assert.False(Ui.Run(Function() form.Timer1.Enabled))
-        File.Delete(image)
-        Mouse(overlay, "OnMouseDown", MouseButtons.Left, 320, 280)
-        Mouse(overlay, "OnMouseMove", MouseButtons.Left, 260, 240)
-        Mouse(overlay, "OnMouseMove", MouseButtons.Left, 200, 200)
-        Mouse(overlay, "OnMouseUp", MouseButtons.Left, 200, 200)
-        Ui.WaitFor(Function() File.Exists(image))
-        Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
-            Assert.Equal(New Size(120, 80), png.Size)
-        End Using
-        Ui.WaitFor(Function() form.Opacity = 1 AndAlso form.Timer1.Enabled)
+        ' A window of known pixels at 700,500 for the overlay to cover.
+        Dim pattern As New Bitmap(300, 250)
+        For x As Integer = 0 To 299
+            For y As Integer = 0 To 249
+                pattern.SetPixel(x, y, Color.FromArgb(x Mod 200 + 50, y, (x + y) Mod 256))
+            Next
+        Next
+        ' It runs on a thread of its own, as another program's window would, so that it repaints
+        ' while the forms' thread is busy.
+        Dim below As New Form With {.FormBorderStyle = FormBorderStyle.None, .StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(700, 500, 300, 250), .BackgroundImage = pattern}
+        Dim host As New Threading.Thread(Sub() Application.Run(below))
+        host.Start()
+        Try
+            Threading.Thread.Sleep(500)
+            Dim screen As New Bitmap(120, 80)
+            Ui.Run(Sub() Graphics.FromImage(screen).CopyFromScreen(800, 560, 0, 0, screen.Size))
 
-        overlay = OpenOverlay()
-        Mouse(overlay, "OnMouseDown", MouseButtons.Right, 200, 200)
-        Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1 AndAlso form.Timer1.Enabled)
+            OpenOverlay()
+            Assert.Equal(0.0, Ui.Run(Function() form.Opacity))
+            Assert.False(Ui.Run(Function() form.Timer1.Enabled))
+            Ui.Xdotool("mousemove 400 400 click 3")
+            Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1 AndAlso form.Timer1.Enabled)
+
+            OpenOverlay()
+            File.Delete(image)
+            Ui.Xdotool("mousemove 920 640 mousedown 1 sleep 0.2 mousemove 860 600 sleep 0.2 mousemove 800 560 sleep 0.2 mouseup 1")
+            Ui.WaitFor(Function() File.Exists(image) AndAlso form.Opacity = 1 AndAlso form.Timer1.Enabled)
+            Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
+                Assert.Equal(screen.Size, png.Size)
+                For x As Integer = 0 To 119
+                    For y As Integer = 0 To 79
+                        Assert.Equal(screen.GetPixel(x, y).ToArgb(), png.GetPixel(x, y).ToArgb())
+                    Next
+                Next
+            End Using
+        Finally
+            below.Invoke(New Action(AddressOf below.Close))
+            host.Join()
+        End Try
     End Sub
 
     <Fact>
@@ -99,21 +121,15 @@ Public Class HotkeyTests
         Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.hanimode_open = True)
         Ui.WaitFor(Function() Ui.OpenForm("Form2") IsNot Nothing)
         Assert.Equal(0.0, Ui.Run(Function() form.Opacity))
-        Mouse(Ui.OpenForm("Form2"), "OnMouseDown", MouseButtons.Right, 200, 200)
+        Ui.Xdotool("mousemove 400 400 click 3")
         Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1)
         Assert.False(Ui.Run(Function() form.hani_mode_open))
     End Sub
 
-    Private Function OpenOverlay() As Form
+    Private Sub OpenOverlay()
         Ui.Xdotool("keydown F10 sleep 0.1 keyup F10")
         Ui.WaitFor(Function() Ui.OpenForm("Form2") IsNot Nothing)
         Threading.Thread.Sleep(500)
-        Return Ui.OpenForm("Form2")
-    End Function
-
-    ''' <summary>Raises a mouse event on the overlay, as the pointer does.</summary>
-    Private Sub Mouse(overlay As Form, handler As String, button As MouseButtons, x As Integer, y As Integer)
-        Ui.Run(Sub() GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(overlay, {New MouseEventArgs(button, 1, x, y, 0)}))
     End Sub
 
     Private Function XdotoolOutput(arguments As String) As String

@@ -6,6 +6,7 @@ Imports System.Threading
 ''' </summary>
 Friend Module Ui
     Private invoker As Control
+    Private thrown As Exception
 
     Public ReadOnly Property OutDir As String
         Get
@@ -38,6 +39,7 @@ Friend Module Ui
     Public Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20)
         Dim limit As DateTime = DateTime.Now.AddSeconds(seconds)
         Do Until Run(condition)
+            If thrown IsNot Nothing Then Throw New InvalidOperationException("the forms' thread threw", Interlocked.Exchange(thrown, Nothing))
             If DateTime.Now > limit Then Throw New TimeoutException("the condition did not come true")
             Thread.Sleep(50)
         Loop
@@ -107,7 +109,8 @@ Friend Module Ui
             If Not setup.ApplicationBase.EndsWith(IO.Path.DirectorySeparatorChar) Then setup.ApplicationBase &= IO.Path.DirectorySeparatorChar
             Dim ready As New ManualResetEvent(False)
             Dim loopThread As New Thread(Sub()
-                                             Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+                                             Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
+                                             AddHandler Application.ThreadException, Sub(sender, e) thrown = e.Exception
                                              invoker = New Control()
                                              Dim handle As IntPtr = invoker.Handle
                                              ready.Set()

@@ -23,7 +23,7 @@ Public Class Form2
             Form1.hani_mode_open = False
             System.Threading.Thread.Sleep(200)
             Me.Close()
-        ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
+        ElseIf (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             sPos = e
             ePos = e
         End If
@@ -33,7 +33,7 @@ Public Class Form2
 
     Private Sub Form2_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
 
-        If e.Button = Windows.Forms.MouseButtons.Left Then
+        If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             Dim grp As Graphics
             Dim pen As Pen
             grp = Me.CreateGraphics
@@ -73,6 +73,9 @@ Public Class Form2
 
         ' Hidden first so the dimmed overlay is not in the captured pixels.
         Me.Opacity = 0.0
+        Me.Hide()
+        Application.DoEvents()
+        System.Threading.Thread.Sleep(200)
 
         ' A click without a drag, or a purely straight drag, gives zero width or height, which the
         ' Bitmap constructor rejects.
