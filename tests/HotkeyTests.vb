@@ -66,7 +66,7 @@ Public Class HotkeyTests
             Ui.Xdotool("keyup F9")
         End Try
         Ui.WaitFor(Function() form.Timer1.Enabled)
-        Dim geometry As String = XdotoolOutput("getwindowfocus -f getwindowgeometry")
+        Dim geometry As String = Ui.Xdotool("getwindowfocus -f getwindowgeometry")
         Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
             Assert.Contains("Geometry: " & png.Width & "x" & png.Height, geometry)
         End Using
@@ -131,11 +131,4 @@ Public Class HotkeyTests
         Ui.WaitFor(Function() Ui.OpenForm("Form2") IsNot Nothing)
         Threading.Thread.Sleep(500)
     End Sub
-
-    Private Function XdotoolOutput(arguments As String) As String
-        Dim run As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text As String = run.StandardOutput.ReadToEnd()
-        run.WaitForExit()
-        Return text
-    End Function
 End Class

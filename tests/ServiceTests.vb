@@ -106,8 +106,7 @@ Public Class ServiceTests
                 Dim written As String = Path.Combine(folder, "Capting.exe")
                 Dim expected As Byte() = File.ReadAllBytes(Path.Combine(Ui.OutDir, "Capting.exe"))
                 Ui.WaitFor(Function() File.Exists(written) AndAlso File.ReadAllBytes(written).SequenceEqual(expected))
-                Dim search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --name """ & line & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                Assert.NotEqual("", search.StandardOutput.ReadToEnd().Trim())
+                Assert.NotEqual("", Ui.Xdotool("search --name """ & line & """").Trim())
             Finally
                 updater.Kill()
             End Try

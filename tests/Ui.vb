@@ -91,10 +91,14 @@ Friend Module Ui
         Run(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyEventArgs(key)}))
     End Sub
 
-    ''' <summary>Sends input to the X display through xdotool.</summary>
-    Public Sub Xdotool(arguments As String)
-        Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False}).WaitForExit()
-    End Sub
+    ''' <summary>Sends input to the X display through xdotool, or asks it; returns what it prints.</summary>
+    Public Function Xdotool(arguments As String) As String
+        Using run As Process = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim text As String = run.StandardOutput.ReadToEnd()
+            run.WaitForExit()
+            Return text
+        End Using
+    End Function
 
     Public Function Md5Hex(text As String) As String
         Return BitConverter.ToString(Security.Cryptography.MD5.Create().ComputeHash(System.Text.Encoding.UTF8.GetBytes(text))).Replace("-", "").ToLower()
