@@ -4,7 +4,7 @@ Public Class HotkeyTests
     Private ReadOnly image As String = Path.Combine(Ui.OutDir, "img.png")
 
     <Fact>
-    Public Sub KeyDownShowsTheKeyNameAndStoresItsCodeAndEscClearsIt()
+    Public Sub KeyDownShowsTheKeyNameAndStoresItWithItsModifiersAndEscClearsIt()
         Dim form As Capting.Form1 = Ui.NewForm1()
         Dim fields = Ui.Run(Function() {
             Tuple.Create(form.set_shorcatkey, form.set_shorcatkey_txtbox),
@@ -25,7 +25,7 @@ Public Class HotkeyTests
             Assert.True(Ui.Run(Function() box.Visible))
             Ui.Press(box, Keys.A Or Keys.Shift Or Keys.Control)
             Assert.Equal("Shift+Control+A", Ui.Run(Function() button.Text))
-            Assert.Equal(CInt(Keys.A), stored(i)())
+            Assert.Equal(CInt(Keys.A Or Keys.Shift Or Keys.Control), stored(i)())
             Assert.Equal("Shift+Control+A", names(i)())
             Assert.False(Ui.Run(Function() box.Visible))
             Ui.Run(Sub() button.PerformClick())
@@ -38,14 +38,16 @@ Public Class HotkeyTests
     End Sub
 
     <Fact>
-    Public Sub ShortcutKeyHeldDownTakesANormalCapture()
-        Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.Shortcatkey = Keys.F8)
+    Public Sub ShortcutKeyHeldDownWithItsModifierTakesANormalCapture()
+        Dim form As Capting.Form1 = Ui.NewForm1(Sub(s) s.Shortcatkey = Keys.F8 Or Keys.Control)
         File.Delete(image)
-        Ui.Xdotool("keydown F8")
+        Ui.Xdotool("keydown F8 sleep 1 keyup F8")
+        Assert.False(File.Exists(image))
+        Ui.Xdotool("keydown ctrl+F8")
         Try
             Ui.WaitFor(Function() File.Exists(image))
         Finally
-            Ui.Xdotool("keyup F8")
+            Ui.Xdotool("keyup ctrl+F8")
         End Try
         Threading.Thread.Sleep(200)
         Using png As New Bitmap(New MemoryStream(File.ReadAllBytes(image)))
@@ -96,6 +98,11 @@ Public Class HotkeyTests
             Assert.Equal(0.0, Ui.Run(Function() form.Opacity))
             Assert.False(Ui.Run(Function() form.Timer1.Enabled))
             Ui.Xdotool("mousemove 400 400 click 3")
+            Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1 AndAlso form.Timer1.Enabled)
+
+            ' A middle click has no start point; it closes the overlay as a click without a drag does.
+            OpenOverlay()
+            Ui.Xdotool("click 2")
             Ui.WaitFor(Function() Ui.OpenForm("Form2") Is Nothing AndAlso form.Opacity = 1 AndAlso form.Timer1.Enabled)
 
             OpenOverlay()

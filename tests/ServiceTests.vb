@@ -19,6 +19,10 @@ Public Class ServiceTests
         Dim sent As String = File.ReadAllText(Path.Combine(uploads, Path.GetFileNameWithoutExtension(url) & ".txt"))
         Assert.Contains("deletepass:" & Ui.Md5Hex("secret"), sent)
         Assert.Contains("capting_key:key-1", sent)
+        Ui.Offline(Sub()
+                       Ui.Run(Sub() form.Capbutton.PerformClick())
+                       Ui.WaitFor(Function() form.StatusTxt.Text = "アップロードに失敗しました" AndAlso form.Capbutton.Enabled AndAlso form.Timer1.Enabled)
+                   End Sub)
     End Sub
 
     <Fact>
@@ -66,6 +70,8 @@ Public Class ServiceTests
                End Sub)
         Assert.Equal("ログインに失敗しました。アカウントを確認してください。", Ui.MessageBoxText(Sub() Ui.Press(login.password_box, Keys.Enter)))
         Assert.True(Ui.Run(Function() login.Panel1.Visible))
+        Ui.Offline(Sub() Assert.Equal("ログインに失敗しました。通信を確認してください。", Ui.MessageBoxText(Sub() login.loggin_but.PerformClick())))
+        Assert.True(Ui.Run(Function() login.Panel1.Visible))
         Ui.Run(Sub()
                    login.password_box.Text = account(1)
                    login.loggin_but.PerformClick()
@@ -87,6 +93,8 @@ Public Class ServiceTests
             form = Ui.NewForm1()
             Assert.Equal("アップデートはありません", Ui.Run(Function() form.StatusTxt.Text))
             Assert.False(Ui.Run(Function() form.updbut.Visible))
+            Ui.Offline(Sub() form = Ui.NewForm1())
+            Assert.Equal("アップデートの確認に失敗しました", Ui.Run(Function() form.StatusTxt.Text))
         Finally
             File.WriteAllText(info, served)
         End Try

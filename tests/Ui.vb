@@ -100,6 +100,17 @@ Friend Module Ui
         End Using
     End Function
 
+    ''' <summary>Runs work with the services unreachable: the proxy points at a closed port.</summary>
+    Public Sub Offline(work As Action)
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
+        Try
+            work()
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
+    End Sub
+
     Public Function Md5Hex(text As String) As String
         Return BitConverter.ToString(Security.Cryptography.MD5.Create().ComputeHash(System.Text.Encoding.UTF8.GetBytes(text))).Replace("-", "").ToLower()
     End Function

@@ -231,7 +231,7 @@ Public Class Form1
 
                 AddHandler box1.FormClosing, New FormClosingEventHandler(AddressOf Form2_Closed)
                 box1.Owner = Me
-                post.Enabled = False
+                Timer1.Enabled = False
                 box1.Show()
 
             End If
@@ -242,6 +242,17 @@ Public Class Form1
         End With
     End Sub
 
+    ''' <summary>
+    ''' A hotkey holds a key code and the modifiers it was set with. It is down when the key and
+    ''' each of those modifiers are.
+    ''' </summary>
+    Private Function HotkeyDown(ByVal id As Keys) As Boolean
+        Return GetAsyncKeyState(id And Keys.KeyCode) <> 0 AndAlso
+            ((id And Keys.Shift) = 0 OrElse GetAsyncKeyState(Keys.ShiftKey) <> 0) AndAlso
+            ((id And Keys.Control) = 0 OrElse GetAsyncKeyState(Keys.ControlKey) <> 0) AndAlso
+            ((id And Keys.Alt) = 0 OrElse GetAsyncKeyState(Keys.Menu) <> 0)
+    End Function
+
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         Dim cap As New Cap
         Dim http As New Http
@@ -250,9 +261,8 @@ Public Class Form1
         Dim ss As String = count.ToString
 
         ' Polled every 10 ms by Timer1. Any nonzero GetAsyncKeyState result counts as a hit, so a
-        ' held key can fire again on a later tick. Only the key code is compared, so modifiers
-        ' shown in the key name play no part.
-        If GetAsyncKeyState(shorcatkey_id) Then
+        ' held key can fire again on a later tick. A hotkey set with modifiers also needs them down.
+        If HotkeyDown(shorcatkey_id) Then
             ' Afterset is raised when the settings panel closes. The first hotkey hit after that
             ' only clears the flag and takes no capture.
             If Afterset = True Then
@@ -265,7 +275,7 @@ Public Class Form1
                 End If
             End If
         End If
-        If GetAsyncKeyState(activecapkey_id) Then
+        If HotkeyDown(activecapkey_id) Then
             If Afterset = True Then
                 Afterset = False
             Else
@@ -276,7 +286,7 @@ Public Class Form1
             End If
         End If
 
-        If GetAsyncKeyState(hanicapkey_id) Then
+        If HotkeyDown(hanicapkey_id) Then
             If Afterset = True Then
                 Afterset = False
             Else
@@ -318,12 +328,12 @@ Public Class Form1
             Dim str As String = GetKeyString(e.KeyData)
             set_shorcatkey.Text = str
 
-            ' Only KeyCode is saved for polling, while the displayed name from GetKeyString keeps
-            ' the modifiers.
-            My.Settings.Shortcatkey = e.KeyCode
+            ' The key code and its modifiers are saved for polling, as the displayed name from
+            ' GetKeyString shows them.
+            My.Settings.Shortcatkey = e.KeyData
             My.Settings.Shorcatkey_name = GetKeyString(e.KeyData)
 
-            shorcatkey_id = e.KeyCode
+            shorcatkey_id = e.KeyData
         End If
 
         set_shorcatkey_txtbox.Visible = False
@@ -349,10 +359,10 @@ Public Class Form1
             Dim str As String = GetKeyString(e.KeyData)
             set_activecapkey.Text = str
 
-            My.Settings.Activecapkey = e.KeyCode
+            My.Settings.Activecapkey = e.KeyData
             My.Settings.Activecapkey_name = GetKeyString(e.KeyData)
 
-            activecapkey_id = e.KeyCode
+            activecapkey_id = e.KeyData
         End If
 
         set_activecapkey_txtbox.Visible = False
@@ -376,10 +386,10 @@ Public Class Form1
             Dim str As String = GetKeyString(e.KeyData)
             set_hanicapkey.Text = str
 
-            My.Settings.Hanicapkey = e.KeyCode
+            My.Settings.Hanicapkey = e.KeyData
             My.Settings.Hanicapkey_name = GetKeyString(e.KeyData)
 
-            hanicapkey_id = e.KeyCode
+            hanicapkey_id = e.KeyData
         End If
 
         set_hanicapkey_txtbox.Visible = False
@@ -416,8 +426,9 @@ Public Class Form1
     End Sub
 
     Private Sub updbut_Click(sender As System.Object, e As System.EventArgs) Handles updbut.Click
-        ' The updater is started by a relative name. End then stops this process right away.
-        Process.Start("CaptingUpdater.exe")
-        End
+        ' The updater is started from this program's folder. Closing the main form ends the
+        ' program and saves the settings.
+        Process.Start(System.AppDomain.CurrentDomain.BaseDirectory & "CaptingUpdater.exe")
+        Me.Close()
     End Sub
 End Class

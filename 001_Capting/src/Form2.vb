@@ -58,10 +58,10 @@ Public Class Form2
                 grp.FillRectangle(Brushes.White, sPos.X, sPos.Y, ePos.X - sPos.X, ePos.Y - sPos.Y)
             End If
 
-            ' ePos takes this event's position only after drawing, so the white box lags one move
-            ' and MouseUp uses the last move point, not the release point.
+            ' ePos takes this event's position only after drawing, so the white box lags one move.
             ePos = e
             grp.Dispose()
+            pen.Dispose()
         End If
     End Sub
 
@@ -77,9 +77,13 @@ Public Class Form2
         Application.DoEvents()
         System.Threading.Thread.Sleep(200)
 
+        ' The region ends at the release point.
+        ePos = e
+
         ' A click without a drag, or a purely straight drag, gives zero width or height, which the
-        ' Bitmap constructor rejects.
-        If ePos.X = sPos.X Or ePos.Y = sPos.Y Then
+        ' Bitmap constructor rejects. A release with no left press before it (a middle click) has
+        ' no start point.
+        If sPos Is Nothing OrElse ePos.X = sPos.X OrElse ePos.Y = sPos.Y Then
             Me.Close()
             Return
         End If
@@ -111,6 +115,7 @@ Public Class Form2
             gr.CopyFromScreen(New Point(sPos.X, sPos.Y), New Point(0, 0), g.Size)
             PictureBox1.Image = g
         End If
+        gr.Dispose()
         Me.Close()
         savestr = System.AppDomain.CurrentDomain.BaseDirectory
 

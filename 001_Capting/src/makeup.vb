@@ -44,6 +44,13 @@ Public Class Http
 
     Private Sub Completed(ByVal sender As Object, ByVal e As System.Net.UploadValuesCompletedEventArgs)
         Net.ServicePointManager.Expect100Continue = False
+        If e.Error IsNot Nothing Then
+            Form1.TextBox1.Text = "アップロードに失敗しました"
+            Form1.StatusTxt.Text = "アップロードに失敗しました"
+            Form1.Capbutton.Enabled = True
+            Form1.Timer1.Enabled = True
+            Exit Sub
+        End If
         Dim x As String = System.Text.Encoding.UTF8.GetString(e.Result)
         Form1.TextBox1.Text = x
         Form1.StatusTxt.Text = "アップロード完了"
@@ -80,6 +87,11 @@ Public Class Http
     End Sub
 
     Private Sub LoginCompleted(ByVal sender As Object, ByVal e As System.Net.UploadValuesCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            Form3.Panel1.Visible = True
+            MessageBox.Show("ログインに失敗しました。通信を確認してください。")
+            Exit Sub
+        End If
         Dim x As String = System.Text.Encoding.UTF8.GetString(e.Result)
         If x = "error" Then
             Form3.Panel1.Visible = True
@@ -112,6 +124,10 @@ Public Class Http
         Dim sr As StringReader
         Dim slin As String = ""
 
+        If e.Error IsNot Nothing Then
+            Form1.StatusTxt.Text = "アップデートの確認に失敗しました"
+            Exit Sub
+        End If
         data = System.Text.Encoding.UTF8.GetString(e.Result)
 
         sr = New StringReader(data)
@@ -162,6 +178,7 @@ Public Class Cap
         screenShot = New Bitmap(Form1.Width - 16, Form1.Height - 64 - 23, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
         Dim graphicScr As Graphics = Graphics.FromImage(screenShot)
         graphicScr.CopyFromScreen(New Point(Form1.Location.X + 8, Form1.Location.Y + 56), New Point(0, 0), screenShot.Size)
+        graphicScr.Dispose()
         Dim appPath As String = System.AppDomain.CurrentDomain.BaseDirectory
         Form4.PictureBox1.Image = screenShot
         Form4.PictureBox1.Image.Save(appPath & "img.png", System.Drawing.Imaging.ImageFormat.Png)
@@ -188,6 +205,7 @@ Public Class Cap
         End If
         Form1.TransparencyKey = Color.Empty
         graphicScr.CopyFromScreen(New Point(r.left, r.top), New Point(0, 0), screenShot.Size)
+        graphicScr.Dispose()
         Dim appPath As String = System.AppDomain.CurrentDomain.BaseDirectory
         Form4.PictureBox1.Image = screenShot
         Form4.PictureBox1.Image.Save(appPath & "img.png", System.Drawing.Imaging.ImageFormat.Png)
