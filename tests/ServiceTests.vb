@@ -101,6 +101,14 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub UpdaterSaysSoWhenARequestFails()
+        Ui.Offline(Sub()
+                       Assert.Equal("アップデートに失敗しました", Ui.MessageBoxText(Sub() Call New CaptingUpdater.Http().getUpdateInfo()))
+                       Assert.Equal("アップデートに失敗しました", Ui.MessageBoxText(Sub() Call New CaptingUpdater.Http().getUpdateFile()))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UpdaterShowsTheInfoLinesAndWritesTheServedCaptingBesideItself()
         Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "capting-updater-" & Guid.NewGuid().ToString("N"))).FullName
         For Each name As String In Directory.GetFiles(Ui.OutDir, "*.dll").Concat({"CaptingUpdater.exe", "CaptingUpdater.exe.config"})

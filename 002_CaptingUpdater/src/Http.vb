@@ -1,4 +1,6 @@
 Public Class Http
+    ' 更新情報で受け取ったmd5 (ダウンロードしたファイルの照合に使う)
+    Private md5 As String = ""
 
     Sub UploadValuesAsync(address As Uri, method As String, data As System.Collections.Specialized.NameValueCollection, userToken As Object)
     End Sub
@@ -23,12 +25,15 @@ Public Class Http
 
     Private Sub getUpdateInfoComp(ByVal sender As Object, ByVal e As System.Net.UploadValuesCompletedEventArgs)
         '↑で非同期処理を開始し、処理が終了すれば呼ばれる筈
-        Dim md5 As String = ""
         Dim versionCheck As Integer
         Dim info As String = ""
         Dim result As String
         Dim sr As IO.StringReader
         Dim readLine As String = ""
+        If e.Error IsNot Nothing Then
+            MsgBox("アップデートに失敗しました")
+            Exit Sub
+        End If
         result = System.Text.Encoding.UTF8.GetString(e.Result)
 
         sr = New IO.StringReader(result)
@@ -75,10 +80,19 @@ Public Class Http
         Dim rawData As Byte()    'バイナリーデータ
         Dim fs As IO.FileStream  'バイナリーデータ書き出し用
         Dim filePath As String  '書き出し用ファイルのパス
+        If e.Error IsNot Nothing Then
+            MsgBox("アップデートに失敗しました")
+            Exit Sub
+        End If
         'ただの文字列
         Dim rawString As String = System.Text.Encoding.UTF8.GetString(e.Result)
         ' Base64からバイナリーデータにする
         rawData = System.Convert.FromBase64String(rawString)
+        ' 受け取ったmd5と一致しなければ書き込まず、起動もしない
+        If BitConverter.ToString(System.Security.Cryptography.MD5.Create().ComputeHash(rawData)).Replace("-", "").ToLower() <> md5.ToLower() Then
+            MsgBox("アップデートに失敗しました")
+            Exit Sub
+        End If
         ' 書き込み用ファイルパス指定
         filePath = directoryName + "Capting.exe"
         ' FileModeをCreateにしてファイルストリームオブジェクト生成
