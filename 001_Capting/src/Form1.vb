@@ -217,8 +217,6 @@ Public Class Form1
         browseropen.Checked = My.Settings.oepnbrowser
         hanimode_open.Checked = My.Settings.hanimode_open
 
-        Dim post As New System.Windows.Forms.Timer
-
         ' The value comes from settings when the form is built. Changing the checkbox takes effect
         ' only on the next start.
         If hani_mode_open = True Then
