@@ -56,7 +56,7 @@ Public Class Form1
     End Function
 #End Region
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Capbutton.Click
+    Private Sub Capbutton_Click(sender As System.Object, e As System.EventArgs) Handles Capbutton.Click
         Dim http As New Http
 
         Dim cap As New Cap
@@ -139,7 +139,7 @@ Public Class Form1
         End If
 
     End Sub
-    Private Sub TextBox2_GotFocus(sender As Object, e As EventArgs) Handles set_pass.GotFocus
+    Private Sub set_pass_GotFocus(sender As Object, e As EventArgs) Handles set_pass.GotFocus
         If set_pass.Focus Then
             'if文が真なら
             If deletepassfocusflag = False Then

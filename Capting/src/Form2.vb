@@ -125,8 +125,8 @@ Public Class Form2
 
         If Form1.uploadcheck.Checked Then
 
-            Dim webClient As New Http
-            webClient.Upload()
+            Dim http As New Http
+            http.Upload()
 
         End If
 

@@ -31,7 +31,7 @@ Public Class Form3
     ''' <summary>
     ''' Enter in either text box runs the same login steps as the button.
     ''' </summary>
-    Private Sub set_shorcatkey_txtbox_KeyDown(sender As Object, e As KeyEventArgs) Handles password_box.KeyDown, emai_box.KeyDown
+    Private Sub password_box_KeyDown(sender As Object, e As KeyEventArgs) Handles password_box.KeyDown, emai_box.KeyDown
 
         If (e.KeyCode = Keys.Enter) Then
             Dim loginhttp As New Capting.Http()

@@ -211,8 +211,8 @@ Public Class Cap
         Form4.PictureBox1.Image.Save(appPath & "img.png", System.Drawing.Imaging.ImageFormat.Png)
         Form1.Location = oldpos
         If Form1.uploadcheck.Checked = True Then
-            Dim capt As Http = New Http
-            capt.Upload()
+            Dim http As Http = New Http
+            http.Upload()
         End If
 
         If Form1.localsave.Checked = True Then
