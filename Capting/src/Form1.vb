@@ -256,7 +256,6 @@ Public Class Form1
         Dim http As New Http
 
         count = count + 1
-        Dim ss As String = count.ToString
 
         ' Polled every 10 ms by Timer1. Any nonzero GetAsyncKeyState result counts as a hit, so a
         ' held key can fire again on a later tick. A hotkey set with modifiers also needs them down.
@@ -323,8 +322,7 @@ Public Class Form1
 
         Else
 
-            Dim str As String = GetKeyString(e.KeyData)
-            set_shorcatkey.Text = str
+            set_shorcatkey.Text = GetKeyString(e.KeyData)
 
             ' The key code and its modifiers are saved for polling, as the displayed name from
             ' GetKeyString shows them.
@@ -354,8 +352,7 @@ Public Class Form1
             activecapkey_id = 0
         Else
 
-            Dim str As String = GetKeyString(e.KeyData)
-            set_activecapkey.Text = str
+            set_activecapkey.Text = GetKeyString(e.KeyData)
 
             My.Settings.Activecapkey = e.KeyData
             My.Settings.Activecapkey_name = GetKeyString(e.KeyData)
@@ -381,8 +378,7 @@ Public Class Form1
             hanicapkey_id = 0
         Else
 
-            Dim str As String = GetKeyString(e.KeyData)
-            set_hanicapkey.Text = str
+            set_hanicapkey.Text = GetKeyString(e.KeyData)
 
             My.Settings.Hanicapkey = e.KeyData
             My.Settings.Hanicapkey_name = GetKeyString(e.KeyData)

@@ -35,9 +35,7 @@ Public Class Form2
 
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             Dim grp As Graphics
-            Dim pen As Pen
             grp = Me.CreateGraphics
-            pen = New Pen(Brushes.Black)
 
             ' Repainting everything black erases the previous box before the new one is drawn.
             grp.FillRectangle(Brushes.Black, 0, 0, Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height)
@@ -61,7 +59,6 @@ Public Class Form2
             ' ePos takes this event's position only after drawing, so the white box lags one move.
             ePos = e
             grp.Dispose()
-            pen.Dispose()
         End If
     End Sub
 

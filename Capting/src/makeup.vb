@@ -22,7 +22,7 @@ Public Class Http
         Dim fName As String = appPath + "img.png"
         Dim Bfile As New System.IO.FileStream(fName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim Bimg(CType(Bfile.Length - 1, Integer)) As Byte
-        Dim rLen As Long = Bfile.Read(Bimg, 0, CType(Bfile.Length, Integer))
+        Bfile.Read(Bimg, 0, CType(Bfile.Length, Integer))
         Bfile.Close()
 
         Dim outdata As String = Convert.ToBase64String(Bimg)
@@ -36,9 +36,8 @@ Public Class Http
         data.Add("deletepass", My.Settings.deletepass)
         data.Add("type", "png")
         data.Add("capting_key", My.Settings.captingkey)
-        Dim method As String = "POST"
         AddHandler wc.UploadValuesCompleted, AddressOf Completed
-        wc.UploadValuesAsync(url, method, data)
+        wc.UploadValuesAsync(url, "POST", data)
         wc.Dispose()
     End Sub
 
@@ -80,9 +79,8 @@ Public Class Http
         Dim data As New Collections.Specialized.NameValueCollection()
         data.Add("email", Form3.emai_box.Text)
         data.Add("password", Form3.password_box.Text)
-        Dim method As String = "POST"
         AddHandler wc.UploadValuesCompleted, AddressOf LoginCompleted
-        wc.UploadValuesAsync(url, method, data)
+        wc.UploadValuesAsync(url, "POST", data)
         wc.Dispose()
     End Sub
 
@@ -109,9 +107,8 @@ Public Class Http
 
         ' POST data
         Dim data As New Collections.Specialized.NameValueCollection()
-        Dim method As String = "POST"
         AddHandler wc.UploadValuesCompleted, AddressOf CheckUpdateCompleted
-        wc.UploadValuesAsync(url, method, data)
+        wc.UploadValuesAsync(url, "POST", data)
         wc.Dispose()
     End Sub
 
@@ -119,7 +116,6 @@ Public Class Http
         Dim UpdateMd5 As String = ""
         Dim UpdateVer As Integer
         Dim CaptingVer As Integer = 123 '123がVER1.2.3ひとまず。
-        Dim hiraku As String = ""
         Dim data As String
         Dim sr As StringReader
         Dim slin As String = ""
@@ -173,7 +169,6 @@ Public Class Cap
 
     Private Declare Function GetWindowRect Lib "user32" () As Long
     Public Sub normal()
-        Dim bgClr As Color = Color.FromArgb(13, 11, 12)
         Dim screenShot As Bitmap
         screenShot = New Bitmap(Form1.Width - 16, Form1.Height - 64 - 23, System.Drawing.Imaging.PixelFormat.Format32bppRgb)
         Dim graphicScr As Graphics = Graphics.FromImage(screenShot)
@@ -190,8 +185,7 @@ Public Class Cap
     End Sub
 
     Public Sub active()
-        Dim cx As Integer = Form1.Location.X
-        Dim oldpos As Point = New Point(cx, Form1.Location.Y)
+        Dim oldpos As Point = Form1.Location
         Dim hWnd As IntPtr = GetForegroundWindow()
         Dim r As RECT = New RECT
 
